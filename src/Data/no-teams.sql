@@ -1,0 +1,2 @@
+-- Run after sample.sql for a database with no Teams table.
+DROP TABLE Teams;
