@@ -228,7 +228,7 @@ End Class
 Public Class RibbonChunk
     Inherits WidgetBase
 
-    Private ReadOnly panel As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoSize = True, .WrapContents = False, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
+    Private ReadOnly panel As New FlowLayoutPanel With {.Location = New Point(3, 16), .AutoSize = True, .WrapContents = False, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
     Private edges As WidgetEdges
 
     Public ReadOnly Property Items As WidgetCollection
