@@ -172,7 +172,7 @@ Public Class Form1
     Private Sub NoTeams()
         ' Fill TeamUserList with ALl users as Team All Consultants
         For Each dRow As DataRow In CustomTables.Tables("Users").Rows
-            TeamUserList.AddItem(New TeamUser("All Consultants", dRow("Consultant").ToString))
+            TeamUserList.AddItem(New TeamUser("All Consultants", dRow("UserName").ToString))
         Next
     End Sub
 
