@@ -220,7 +220,8 @@ Public Class Form1
 
         ' Uses team user class to make a list of teams and their users to be displayed
         If TeamUserList.Count = 0 Then
-            ' No user joined to a team, so every user falls back to "All Consultants".
+            ' No user joined to a team, so every user falls back to "All Consultants", listed after the teams.
+            If Not TeamsList.Contains("All Consultants") Then TeamsList.Add("All Consultants")
             For Each dRow As DataRow In CustomTables.Tables("Users").Rows
                 TeamUserList.AddItem(New TeamUser("All Consultants", dRow("Username").ToString))
             Next

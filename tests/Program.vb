@@ -17,6 +17,7 @@ Module Program
         Check("team filter", AddressOf TeamFilter, teams)
         Check("no Teams table", AddressOf NoTeamsTable, MakeDatabase("noteams", File.ReadAllText("src/Data/no-teams.sql")))
         Check("empty Teams table", AddressOf EmptyTeamsTable, MakeDatabase("emptyteams", "DELETE FROM Teams;"))
+        Check("teams with no members", AddressOf TeamsWithNoMembers, MakeDatabase("nomembers", "UPDATE Users SET TeamId = NULL;"))
         Check("heading rows shaded", AddressOf HeadingRowsShaded, teams)
         Check("Teams lookups", AddressOf TeamsLookups, teams)
         Console.WriteLine("{0} passed, {1} failed", passed, failed)
@@ -137,6 +138,12 @@ Module Program
         form.Button3.PerformActivate()
         Expect("All Consultants:4,4,2,10", Report(form).Split("|"c)(0))
         Expect(6, form.DataGridView1.Rows.Count)
+    End Sub
+
+    Sub TeamsWithNoMembers(form As Form1)
+        form.Button3.PerformActivate()
+        Expect("Accounts:0,0,0,0|Sales:0,0,0,0|All Consultants:4,4,2,10|Anna Smith:2,1,0,3|Ben Jones:0,0,1,1|" &
+               "Cara Brown:1,1,1,3|Sean O'Neil:0,2,0,2|Dan Grey:1,0,0,1|Grand Totals:4,4,2,10", Report(form))
     End Sub
 
     Sub HeadingRowsShaded(form As Form1)
