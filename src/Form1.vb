@@ -406,7 +406,7 @@ Public Class Form1
                             ' Single quotes are doubled so a value such as O'Neil becomes O''Neil
                             ' and stays inside its SQL literal; one count query runs per
                             ' consultant per call type.
-                            dr.Item(drv(1).ToString()) = DataService.DataProperties.GetCount(String.Format(callsSQL, New Object() {dr.Item("ShortForm").ToString().Replace("'", "''"), drv(1).ToString().Replace("'", "''"), startDate.ToString("yyyy-MM-dd"), endDate.ToString("yyyy-MM-dd")}))
+                            dr.Item(drv(1).ToString()) = DataService.DataProperties.GetCount(String.Format(callsSQL, dr.Item("ShortForm").ToString().Replace("'", "''"), drv(1).ToString().Replace("'", "''"), startDate.ToString("yyyy-MM-dd"), endDate.ToString("yyyy-MM-dd")))
 
                             ' Each count goes three places: the team's column, the team's Totals
                             ' and the consultant's Totals. E.g. counts 12 and 5 give the

@@ -1,27 +1,27 @@
 ' Holds one team and user pair, whose Team and User properties Teams reads when matching entries.
 Public Class TeamUser
-    Private Team1 As String
-    Private User1 As String
+    Private teamName As String
+    Private userName As String
     Private shortForm As String
 
     Public Sub New(ByVal team As String, ByVal user As String)
-        Team1 = team
-        User1 = user
+        teamName = team
+        userName = user
     End Sub
     Public Property Team As String
         Get
-            Return Team1
+            Return teamName
         End Get
         Set(ByVal value As String)
-            Team1 = value
+            teamName = value
         End Set
     End Property
     Public Property User As String
         Get
-            Return User1
+            Return userName
         End Get
         Set(ByVal value As String)
-            User1 = value
+            userName = value
         End Set
     End Property
 

@@ -34,10 +34,10 @@ Public Class Teams
 
     Public Function GetTeamUsers(teamName As String) As List(Of TeamUser)
         targetTeam = teamName
-        Return TeamUsers.FindAll(AddressOf GetUsers)
+        Return TeamUsers.FindAll(AddressOf IsTeamMember)
     End Function
 
-    Private Function GetUsers(item As TeamUser) As Boolean
+    Private Function IsTeamMember(item As TeamUser) As Boolean
         ' Case-sensitive, unlike the user match in IsUserPresent, so "sales" does not match
         ' "Sales".
         If item.Team = targetTeam Then
